@@ -1,5 +1,3 @@
-Imports System.Drawing
-Imports System.Reflection
 Imports Accept_Bot
 Imports Xunit
 
