@@ -17,7 +17,7 @@ Public Class Form1
     Public Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function
 
-    Private Sub pnlTitle_MouseDown(sender As Object, e As MouseEventArgs) Handles DragPanel.MouseDown
+    Private Sub DragPanel_MouseDown(sender As Object, e As MouseEventArgs) Handles DragPanel.MouseDown
         ReleaseCapture()
         SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, Nothing)
     End Sub
