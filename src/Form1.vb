@@ -50,7 +50,7 @@ Public Class Form1
             Case WM_NCPAINT
                 If useAeroGlass Then
                     Dim v As Integer = 2
-                    Dim i = DwmSetWindowAttribute(Me.Handle, 2, v, 4)
+                    DwmSetWindowAttribute(Me.Handle, 2, v, 4)
                     Dim margins As New MARGINS() With {
                         .bottomHeight = 1,
                         .leftWidth = 0,
