@@ -59,8 +59,6 @@ Public Class Form1
                     }
                     DwmExtendFrameIntoClientArea(Me.Handle, margins)
                 End If
-                Exit Select
-            Case Else
         End Select
 
         MyBase.WndProc(m)
